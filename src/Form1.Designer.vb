@@ -70,8 +70,8 @@ Partial Class Form1
         Me.ToolStrip3 = New System.Windows.Forms.ToolStrip()
         Me.ToolStripButton13 = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripButton14 = New System.Windows.Forms.ToolStripButton()
-        Me.WebBrowser2 = New System.Windows.Forms.WebBrowser()
-        Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
+        Me.WebBrowser2 = New Stubs.WebBrowser()
+        Me.WebBrowser1 = New Stubs.WebBrowser()
         Me.ToolStrip2 = New System.Windows.Forms.ToolStrip()
         Me.ToolStripTextBox1 = New System.Windows.Forms.ToolStripTextBox()
         Me.ToolStripButton4 = New System.Windows.Forms.ToolStripButton()
@@ -660,9 +660,9 @@ Partial Class Form1
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
-    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents WebBrowser1 As Stubs.WebBrowser
     Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
-    Friend WithEvents WebBrowser2 As System.Windows.Forms.WebBrowser
+    Friend WithEvents WebBrowser2 As Stubs.WebBrowser
     Friend WithEvents ToolStripDropDownButton11 As System.Windows.Forms.ToolStripDropDownButton
     Friend WithEvents ToolStripDropDownButton10 As System.Windows.Forms.ToolStripDropDownButton
     Friend WithEvents ToolStripDropDownButton9 As System.Windows.Forms.ToolStripDropDownButton
