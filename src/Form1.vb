@@ -288,8 +288,8 @@ Public Class Form1
 
                         ToolStripStatusLabel1.Text = "所得税の処理中"
                         ' Stamps are compared as numbers, and Val("") is 0, so a category that was
-                        ' never imported always fetches. Only this branch compares dates; the
-                        ' other indexes load their page and store nothing.
+                        ' never imported always fetches. Every index compares its own stored date
+                        ' in the same way.
                         If Val(D_Syotoku) < Val(DF) Then
                             Kubun = "syotoku"
 
@@ -305,21 +305,133 @@ Public Class Form1
 
                         ToolStripStatusLabel1.Text = "所得税の処理終了"
 
-                    Case 1
+                    Case 1  '源泉所得税
 
-                    Case 2
+                        ToolStripStatusLabel1.Text = "源泉所得税の処理中"
+                        If Val(D_Gensen) < Val(DF) Then
+                            Kubun = "gensen"
 
-                    Case 3
+                            GetData(1)
+                            D_Gensen = DF
+                            If Koushin = 0 Then
+                                Koushin = 1
+                            End If
+                            NewData = NewData & TaxName & " の " & DF & " データを取り込みました。(" & Now.ToString("yyyy年MM月dd日") & ")" & vbCrLf
+                        End If
 
-                    Case 4
+                        ToolStripStatusLabel1.Text = "源泉所得税の処理終了"
 
-                    Case 5
+                    Case 2  '譲渡所得
 
-                    Case 6
+                        ToolStripStatusLabel1.Text = "譲渡所得の処理中"
+                        If Val(D_Jouto) < Val(DF) Then
+                            Kubun = "jouto"
 
-                    Case 7
+                            GetData(1)
+                            D_Jouto = DF
+                            If Koushin = 0 Then
+                                Koushin = 1
+                            End If
+                            NewData = NewData & TaxName & " の " & DF & " データを取り込みました。(" & Now.ToString("yyyy年MM月dd日") & ")" & vbCrLf
+                        End If
 
-                    Case 8
+                        ToolStripStatusLabel1.Text = "譲渡所得の処理終了"
+
+                    Case 3  '相続税・贈与税
+
+                        ToolStripStatusLabel1.Text = "相続税・贈与税の処理中"
+                        If Val(D_Souzoku) < Val(DF) Then
+                            Kubun = "souzoku"
+
+                            GetData(1)
+                            D_Souzoku = DF
+                            If Koushin = 0 Then
+                                Koushin = 1
+                            End If
+                            NewData = NewData & TaxName & " の " & DF & " データを取り込みました。(" & Now.ToString("yyyy年MM月dd日") & ")" & vbCrLf
+                        End If
+
+                        ToolStripStatusLabel1.Text = "相続税・贈与税の処理終了"
+
+                    Case 4  '財産の評価
+
+                        ToolStripStatusLabel1.Text = "財産の評価の処理中"
+                        If Val(D_Zaisan) < Val(DF) Then
+                            Kubun = "zaisan"
+
+                            GetData(1)
+                            D_Zaisan = DF
+                            If Koushin = 0 Then
+                                Koushin = 1
+                            End If
+                            NewData = NewData & TaxName & " の " & DF & " データを取り込みました。(" & Now.ToString("yyyy年MM月dd日") & ")" & vbCrLf
+                        End If
+
+                        ToolStripStatusLabel1.Text = "財産の評価の処理終了"
+
+                    Case 5  '法人税
+
+                        ToolStripStatusLabel1.Text = "法人税の処理中"
+                        If Val(D_Houjin) < Val(DF) Then
+                            Kubun = "houjin"
+
+                            GetData(1)
+                            D_Houjin = DF
+                            If Koushin = 0 Then
+                                Koushin = 1
+                            End If
+                            NewData = NewData & TaxName & " の " & DF & " データを取り込みました。(" & Now.ToString("yyyy年MM月dd日") & ")" & vbCrLf
+                        End If
+
+                        ToolStripStatusLabel1.Text = "法人税の処理終了"
+
+                    Case 6  '消費税
+
+                        ToolStripStatusLabel1.Text = "消費税の処理中"
+                        If Val(D_Syouhi) < Val(DF) Then
+                            Kubun = "syouhi"
+
+                            GetData(1)
+                            D_Syouhi = DF
+                            If Koushin = 0 Then
+                                Koushin = 1
+                            End If
+                            NewData = NewData & TaxName & " の " & DF & " データを取り込みました。(" & Now.ToString("yyyy年MM月dd日") & ")" & vbCrLf
+                        End If
+
+                        ToolStripStatusLabel1.Text = "消費税の処理終了"
+
+                    Case 7  '印紙税
+
+                        ToolStripStatusLabel1.Text = "印紙税の処理中"
+                        If Val(D_Inshi) < Val(DF) Then
+                            Kubun = "inshi"
+
+                            GetData(1)
+                            D_Inshi = DF
+                            If Koushin = 0 Then
+                                Koushin = 1
+                            End If
+                            NewData = NewData & TaxName & " の " & DF & " データを取り込みました。(" & Now.ToString("yyyy年MM月dd日") & ")" & vbCrLf
+                        End If
+
+                        ToolStripStatusLabel1.Text = "印紙税の処理終了"
+
+                    Case 8  '法定調書
+
+                        ToolStripStatusLabel1.Text = "法定調書の処理中"
+                        If Val(D_Houtei) < Val(DF) Then
+                            Kubun = "houtei"
+
+                            GetData(1)
+                            D_Houtei = DF
+                            If Koushin = 0 Then
+                                Koushin = 1
+                            End If
+                            NewData = NewData & TaxName & " の " & DF & " データを取り込みました。(" & Now.ToString("yyyy年MM月dd日") & ")" & vbCrLf
+                        End If
+
+                        ToolStripStatusLabel1.Text = "法定調書の処理終了"
 
                 End Select
 
@@ -627,6 +739,7 @@ Line2:
                 Dim ss5 As New StreamWriter(DataFolderTemp & "\" & filename, False, enju8)
                 ss5.Write(s5.ReadToEnd)
                 ss5.Close()
+                s5.Close()
 
             Loop
 
