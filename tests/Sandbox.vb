@@ -77,6 +77,11 @@ Public MustInherit Class Sandbox
         End Get
     End Property
 
+    ''' <summary>The names of the folders in the data folder, sorted.</summary>
+    Protected Shared Function DataFolders() As IEnumerable(Of String)
+        Return Directory.GetDirectories(DataFolderP).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n)
+    End Function
+
     ''' <summary>Runs the action on the forms' thread and rethrows what it threw.</summary>
     Protected Shared Sub OnUi(action As Action)
         Dim failure As Exception = Nothing

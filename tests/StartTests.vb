@@ -28,7 +28,7 @@ Public Class StartTests
         StartMain("")
         Assert.Contains("これから質疑応答事例を取り込みます", Messages.Single())
         Assert.Equal("", GetSetting("nta", "base", "data", ""))
-        Assert.Equal({"Master", "temp"}, Directory.GetDirectories(DataFolderP).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
+        Assert.Equal({"Master", "temp"}, DataFolders())
     End Sub
 
     <Fact>
