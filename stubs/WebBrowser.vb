@@ -72,7 +72,7 @@ Namespace Stubs
                         path = path.Substring(0, path.IndexOf("#"))
                     End If
                     path = path.Replace("\"c, IO.Path.DirectorySeparatorChar)
-                    address = New Uri(IO.Path.GetFullPath(path))
+                    address = New UriBuilder(New Uri(IO.Path.GetFullPath(path))) With {.Fragment = fragment}.Uri
                     modified = File.GetLastWriteTime(path)
                     page = Decode(File.ReadAllBytes(path), "")
                     If path.EndsWith(".xml", StringComparison.OrdinalIgnoreCase) Then page = Transformed(path)

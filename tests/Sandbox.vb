@@ -70,7 +70,7 @@ Public MustInherit Class Sandbox
         End Try
     End Sub
 
-    ''' <summary>The program's main window, as the forms reach it.</summary>
+    ''' <summary>The program's main window, as the forms reach it (on the forms' thread).</summary>
     Protected Shared ReadOnly Property Main As ntaQA.Form1
         Get
             Return Global.ntaQA.My.MyProject.Forms.Form1
@@ -82,8 +82,15 @@ Public MustInherit Class Sandbox
         Return Directory.GetDirectories(DataFolderP).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n)
     End Function
 
-    ''' <summary>Runs the action on the forms' thread and rethrows what it threw.</summary>
+    ''' <summary>
+    ''' Runs the action on the forms' thread and rethrows what it threw. Default instances are kept
+    ''' per thread, so Main is the program's window only there.
+    ''' </summary>
     Protected Shared Sub OnUi(action As Action)
+        If Thread.CurrentThread Is uiThread Then
+            action()
+            Return
+        End If
         Dim failure As Exception = Nothing
         Using finished As New ManualResetEventSlim
             work.Add(Sub()
@@ -103,6 +110,11 @@ Public MustInherit Class Sandbox
     Protected Shared Sub StartMain(Optional base As String = "1")
         If base <> "" Then SaveSetting("nta", "base", "data", base)
         OnUi(Sub() Main.Show())
+    End Sub
+
+    ''' <summary>Clicks the item as a person can: only while it is enabled (Mono's PerformClick does not check).</summary>
+    Protected Shared Sub Click(item As ToolStripItem)
+        If item.Enabled Then item.PerformClick()
     End Sub
 
     Private Shared Function StartUiThread() As Thread
