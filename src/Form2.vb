@@ -21,8 +21,9 @@ Public Class Form2
         If ListBox1.SelectedItem Is Nothing Then Exit Sub
         Dim chosen() As String = ListBox1.SelectedItem.ToString.Split("\"c)
         DF = chosen(1)
-        Form1.WebBrowser1.Navigate(DataFolderP & "\" & chosen(0) & "\" & DF & "\Text\qa.html")
-        Form1.MokujiTreeView(DataFolderP & "\" & chosen(0) & "\" & DF & "\mokuji.txt", DF, chosen(0))
+        Dim release As String = DataFolderP & "\" & chosen(0) & "\" & DF
+        Form1.WebBrowser1.Navigate(release & "\Text\qa.html")
+        Form1.MokujiTreeView(release & "\mokuji.txt", DF, chosen(0))
         Me.Close()
     End Sub
 End Class

@@ -74,8 +74,11 @@ Namespace Stubs
                     path = path.Replace("\"c, IO.Path.DirectorySeparatorChar)
                     address = New UriBuilder(New Uri(IO.Path.GetFullPath(path))) With {.Fragment = fragment}.Uri
                     modified = File.GetLastWriteTime(path)
-                    page = Decode(File.ReadAllBytes(path), "")
-                    If path.EndsWith(".xml", StringComparison.OrdinalIgnoreCase) Then page = Transformed(path)
+                    If path.EndsWith(".xml", StringComparison.OrdinalIgnoreCase) Then
+                        page = Transformed(path)
+                    Else
+                        page = Decode(File.ReadAllBytes(path), "")
+                    End If
                 End If
                 ShowPage(page, fragment)
             Catch ex As Exception
