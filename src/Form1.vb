@@ -692,8 +692,8 @@ Line2:
         mokuji1()
 
         Dim s4 As New StreamReader(DataFolderTemp & "\list.txt", enju8)
-        ' Any download or write error ends this loop silently. Pages already listed in SC are
-        ' still merged below.
+        ' A download or write error is thrown on to the caller, so nothing is merged and the stamp
+        ' is not saved.
         Try
 
             Do While s4.EndOfStream = False
@@ -745,7 +745,7 @@ Line2:
 
         Catch ex As Exception
             '例外が発生した時の処理
-
+            Throw
         Finally
             '閉じる
             s4.Close()
@@ -775,7 +775,7 @@ Line2:
             id2 = Regex.Replace(nu, ".htm", "", RegexOptions.IgnoreCase)
             nu = DataFolderTemp & "\" & nu
             Dim s3 As StreamReader
-            s3 = New StreamReader(nu, enjpc)
+            s3 = New StreamReader(nu, enju8)
             Dim ss3 As String
             Dim cc As Integer = 0
 
@@ -829,19 +829,19 @@ Line2:
 
                     ss3 = Regex.Replace(ss3, "&HELlip;", "・・・", RegexOptions.IgnoreCase)
                     ss3 = ss3.Trim()
-                    ss3 = Regex.Replace(ss3, "<img .+/01.gif.+?>", "①", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img .+/02.gif.+?>", "②", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img .+/03.gif.+?>", "③", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img .+/04.gif.+?>", "④", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img .+/05.gif.+?>", "⑤", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img .+/06.gif.+?>", "⑥", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img .+/07.gif.+?>", "⑦", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img .+/08.gif.+?>", "⑧", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img .+/09.gif.+?>", "⑨", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img .+/10.gif.+?>", "⑩", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img.+alt=""てん.+?>", "填", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img.+alt=""トン.+?>", "t", RegexOptions.IgnoreCase)
-                    ss3 = Regex.Replace(ss3, "<img.+alt=""平方メートル.+?>", "㎡", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img [^>]+/01.gif.+?>", "①", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img [^>]+/02.gif.+?>", "②", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img [^>]+/03.gif.+?>", "③", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img [^>]+/04.gif.+?>", "④", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img [^>]+/05.gif.+?>", "⑤", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img [^>]+/06.gif.+?>", "⑥", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img [^>]+/07.gif.+?>", "⑦", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img [^>]+/08.gif.+?>", "⑧", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img [^>]+/09.gif.+?>", "⑨", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img [^>]+/10.gif.+?>", "⑩", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img[^>]+alt=""てん.+?>", "填", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img[^>]+alt=""トン.+?>", "t", RegexOptions.IgnoreCase)
+                    ss3 = Regex.Replace(ss3, "<img[^>]+alt=""平方メートル.+?>", "㎡", RegexOptions.IgnoreCase)
                     ' Site-relative paths are made absolute here because the image loop below only
                     ' handles src values that begin with http.
                     ss3 = ss3.Replace("/law/shitsugi/", "https://www.nta.go.jp/law/shitsugi/")
@@ -863,13 +863,13 @@ Line2:
                         ss3 = Regex.Replace(ss3, "src=""/law/shitsugi/hotei/img/", "src=""https://http://www.nta.go.jp/law/shitsugi/hotei/img/", RegexOptions.IgnoreCase)
                         ss3 = Regex.Replace(ss3, "src=""../Images/", "src=""https://www.nta.go.jp/law/shitsugi/hotei/", RegexOptions.IgnoreCase)
                     End If
-                    If TaxName = "財産評価" Then
+                    If TaxName = "財産の評価" Then
                         ss3 = Regex.Replace(ss3, "src=""../../../../../category/icon_img/no_img/", "src=""https://www.nta.go.jp/category/icon_img/no_img/", RegexOptions.IgnoreCase)
                         ss3 = Regex.Replace(ss3, "src=""../img/", "src=""https://www.nta.go.jp/law/shitsugi/hotei/img/", RegexOptions.IgnoreCase)
                     End If
 
                     Dim urlhead As String
-                    urlhead = Regex.Match(filename, "http.+/").ToString
+                    urlhead = Regex.Match(SiteAdd, "http.+/").ToString & Regex.Match(filename.Replace("-", "/"), ".+/").ToString
 
                     ss3 = Regex.Replace(ss3, "src=""images", "src=""" & urlhead & "images", RegexOptions.IgnoreCase)
                     ss3 = Regex.Replace(ss3, "src=""img", "src=""" & urlhead & "img", RegexOptions.IgnoreCase)
@@ -897,7 +897,7 @@ Line2:
                         ms = Regex.Matches(ss3, "src="".+?""", RegexOptions.IgnoreCase)
                         max = cc2 - 1
 
-                        For ct = 0 To max
+                        For ct = 0 To ms.Count - 1
 
                             Dim img As String
                             img = Regex.Match(ms(ct).ToString, """.+?""").ToString.Replace("""", "")
@@ -995,7 +995,7 @@ Line2:
         Loop
 
         s7.Close()
-        S8.AppendLine("</body</html>")
+        S8.AppendLine("</body></html>")
         S9.AppendLine("</Honbun></Jou></Joubun>")
         Dim s10 As New StreamWriter(RecFolder & "\Text\qa.html", False, enju8)
         ' AppendLine returns the builder, so this writes its full text plus one trailing newline.
@@ -1070,7 +1070,7 @@ Line2:
                     w = Regex.Replace(w, "&nbsp;", " ", RegexOptions.IgnoreCase)
                     w = Regex.Replace(w, "&emsp;", "　", RegexOptions.IgnoreCase)
                     w = Regex.Replace(w, "  ", "　", RegexOptions.IgnoreCase)
-                    w = Regex.Replace(w, "<img.+alt=""てん"".+?/>", "填", RegexOptions.IgnoreCase)
+                    w = Regex.Replace(w, "<img[^>]+alt=""てん"".+?/>", "填", RegexOptions.IgnoreCase)
                     ' Any "new" on the raw line, for example in a class or image name, marks the
                     ' case as new.
                     If w.Contains("new") Then
@@ -1088,7 +1088,7 @@ Line2:
                     sk1c = kcount.ToString.PadLeft(4, "0")
                     ' A case without a link keeps an all-space id, and its title is wrapped in
                     ' full-width parentheses.
-                    If mkji2 = "" Then
+                    If Trim(mkji2) = "" Then
                         sb.AppendLine(mkji2 & sk1 & sk1c & "（" & mkji1 & "）")
                     Else
                         sb.AppendLine(mkji2 & sk1 & sk1c & mkji1)
@@ -1390,9 +1390,12 @@ Line1:
     End Sub
 
     Private Sub ToolStripButton4_Click(sender As Object, e As EventArgs) Handles ToolStripButton4.Click
-        ' The keyword goes inside a single-quoted XPath literal, so a keyword containing ' or XML
-        ' characters such as < or & produces an unusable stylesheet. An empty keyword matches
-        ' every Honbun.
+        ' The keyword is the text of an xsl:variable, escaped for XML, so the XPath never parses it.
+        ' An empty keyword matches every Honbun. With no category chosen there is no release to
+        ' filter.
+        If TaxName = "" Then
+            Exit Sub
+        End If
         xsl1 = "<?xml version=""1.0"" encoding=""UTF-8"" ?>" & _
         "<xsl:stylesheet version=""1.0"" xmlns:xsl=""http://www.w3.org/1999/XSL/Transform"">" & _
         "<xsl:output method=""html"" version=""4.01"" encoding=""UTF-8"" indent=""yes"" />" & _
@@ -1403,11 +1406,11 @@ Line1:
         "<title>" & TaxName & "質疑応答事例</title>" & _
         "</head>" & _
         "<body>" & _
-        "<xsl:apply-templates select=""Joubun/Jou/Honbun[contains(.,'"
+        "<xsl:variable name=""kw"">"
 
-        kw = ToolStripTextBox1.Text
+        kw = System.Security.SecurityElement.Escape(ToolStripTextBox1.Text)
 
-        xsl2 = "')]"" />" & _
+        xsl2 = "</xsl:variable><xsl:apply-templates select=""Joubun/Jou/Honbun[contains(.,$kw)]"" />" & _
         "</body></html>" & _
         "</xsl:template>" & _
         "<xsl:template match=""Honbun""><div><xsl:apply-templates /></div></xsl:template>" & _
@@ -1509,9 +1512,18 @@ Line1:
 
     Private Sub 強制取得ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 強制取得ToolStripMenuItem.Click, 強制取得ToolStripMenuItem1.Click
         ' Imports whatever category the shared fields name, regardless of date. SiteAdd, TaxName
-        ' and Kubun are "" after Junkai until a category button is used.
+        ' and Kubun are "" after Junkai until a category button is used, and then this does nothing.
+        If SiteAdd = "" Then
+            Exit Sub
+        End If
         getting.Show()
-        GetData(1)
+        Try
+            GetData(1)
+        Catch ex As Exception
+            getting.fc(1)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラーが発生しました。")
+            Exit Sub
+        End Try
         WebBrowser1.Navigate(RecFolder & "\Text\qa.html")
 
         MokujiTreeView(RecFolder & "\mokuji.txt", DF, TaxName)

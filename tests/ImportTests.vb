@@ -69,8 +69,37 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub CasePageThatFails_IsReportedAndItsCategoryFetchedAgainLater()
+        For i = 1 To 8
+            SaveSetting("nta", Releases(i, 1), "date", Releases(i, 2))
+        Next
+        StartMain()
+        Dim page = Path.Combine(Site, "shotoku", "03", "01.htm")
+        File.Move(page, page & ".aside")
+        Try
+            OnUi(Sub()
+                     Main.最新データの確認ToolStripMenuItem.PerformClick()
+                     Main.所得税ToolStripMenuItem.PerformClick()
+                     Main.強制取得ToolStripMenuItem1.PerformClick()
+                 End Sub)
+        Finally
+            File.Move(page & ".aside", page)
+        End Try
+        Assert.Equal(3, Messages.Count)
+        Assert.All({Messages(0), Messages(2)}, Sub(message) Assert.Contains("404", message))
+        Assert.Equal("", GetSetting("nta", "syotoku", "date", ""))
+        Assert.Equal("", History())
+        OnUi(Sub() Main.最新データの確認ToolStripMenuItem.PerformClick())
+        Assert.Equal("20230515", GetSetting("nta", "syotoku", "date", ""))
+        Assert.Contains("確定申告書の提出先", File.ReadAllText(DataFolderP & "\所得税\20230515\Text\qa.html"))
+    End Sub
+
+    <Fact>
     Public Sub ForcedImport_ImportsShowsAndRecordsTheChosenCategory()
         SaveSetting("nta", "syotoku", "date", "20230515")
+        StartMain()
+        OnUi(Sub() Main.強制取得ToolStripMenuItem1.PerformClick())
+        Assert.Equal({"Master", "temp"}, DataFolders())
         Dim release = ForceShotoku()
         Assert.True(File.Exists(release & "\Text\qa.html"))
         OnUi(Sub()
@@ -110,7 +139,7 @@ Public Class ImportTests
         Assert.Contains("給与所得の収入金額の計算（所得税）の取扱い", page)
         Assert.DoesNotContain("(", page)
         Assert.Contains("<p>給与所得の収入金額の計算については", page)
-        Assert.Contains("<p>計算は①のとおりです。</p>", page)
+        Assert.Contains("<p><img src=""../Images/zu1.gif"" alt=""図"" />の計算は①のとおりです。</p>", page)
         Assert.Contains("<a href=""https://www.nta.go.jp/law/shitsugi/shotoku/01.htm"">", page)
         Assert.Contains(page, File.ReadAllText(release & "\Text\qa.html"))
         Dim xml As New XmlDocument
@@ -128,6 +157,12 @@ Public Class ImportTests
         Dim xml = File.ReadAllText(release & "\Text\qa.xml")
         Assert.Equal(2, xml.Split({"src=""../Images/zu1.gif"""}, StringSplitOptions.None).Length - 1)
         Assert.Contains("src=""../Images/zu1.gif(0).gif""", xml)
+        OnUi(Sub()
+                 Main.財産の評価ToolStripMenuItem.PerformClick()
+                 Main.強制取得ToolStripMenuItem1.PerformClick()
+             End Sub)
+        Assert.True(File.Exists(DataFolderP & "\財産の評価\20190422\Images\hyo1.gif"))
+        Assert.Contains("src=""../Images/hyo1.gif""", File.ReadAllText(DataFolderP & "\財産の評価\20190422\Text\qa.xml"))
     End Sub
 
     <Theory>

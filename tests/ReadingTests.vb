@@ -143,8 +143,16 @@ Public Class ReadingTests
                  Dim shown = Page().body.createTextRange().text
                  Assert.Contains("定期同額給与の判定", shown)
                  Assert.DoesNotContain("工事進行基準の適用", shown)
+                 Main.ToolStripTextBox1.Text = "Q&A"
+                 Main.ToolStripButton4.PerformClick()
+                 Assert.Equal(shown, Page().body.createTextRange().text)
+                 Main.ToolStripTextBox1.Text = "<O'Neil>"
+                 Main.ToolStripButton4.PerformClick()
+                 Assert.Null(Page().body.createTextRange().text)
+                 Main.最新データの確認ToolStripMenuItem.PerformClick()
+                 Main.ToolStripButton4.PerformClick()
              End Sub)
-        Assert.Contains("contains(.,'定期同額')", File.ReadAllText(DataFolderP & "\法人税\20230630\Text\kensaku.xsl"))
+        Assert.Contains("&lt;O&apos;Neil&gt;", File.ReadAllText(DataFolderP & "\法人税\20230630\Text\kensaku.xsl"))
     End Sub
 
     <Fact>
