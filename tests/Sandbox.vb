@@ -118,6 +118,9 @@ Public MustInherit Class Sandbox
     End Sub
 
     Private Shared Function StartUiThread() As Thread
+        ' Mono writes changed settings to disk on timers due up to 3 s later. Ending the run while they
+        ' fire lets Mono stop its timer thread mid-work, and the run then exits with 1 though all passed.
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Thread.Sleep(4000)
         Dim t As New Thread(Sub()
                                 Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
                                 AddHandler timer.Tick, AddressOf Answer
