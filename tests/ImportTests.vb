@@ -1,6 +1,6 @@
 Imports System.Xml
 
-''' <summary>Issue: the site stand-in and importing (first run, update check, 強制取得).</summary>
+''' <summary>Importing from the site (first run, update check, 強制取得).</summary>
 Public Class ImportTests
     Inherits Sandbox
 

@@ -1,6 +1,6 @@
 Imports System.Diagnostics
 
-''' <summary>Issue: reading the imported Q&amp;A (categories, tree, search, extraction, styles, past releases).</summary>
+''' <summary>Reading the imported Q&amp;A (categories, tree, search, extraction, styles, past releases).</summary>
 Public Class ReadingTests
     Inherits Sandbox
 

@@ -1,4 +1,4 @@
-''' <summary>Issue: build, start and the missing classes.</summary>
+''' <summary>Start, the first-run question, history, registration and version information.</summary>
 Public Class StartTests
     Inherits Sandbox
 
