@@ -123,7 +123,7 @@ Public Class Form1
             KRireki = "************更新履歴************"
         Else
             Dim sr As New System.IO.StreamReader(DataFolderP & "\rireki.txt", enju8)
-            KRireki = sr.ReadToEnd.ToString
+            KRireki = sr.ReadToEnd
             sr.Close()
 
 
@@ -595,7 +595,7 @@ Public Class Form1
         Dim folder As String
         ' Reads lastModified itself so it also works when called from 強制取得 without Junkai.
         ' Importing the same stamp again reuses and overwrites the same folder.
-        folder = CStr(LastModify(SiteAdd))
+        folder = LastModify(SiteAdd)
         DF = folder
         DataFolderPT = DataFolderP & "\" & TaxName
 
@@ -625,7 +625,7 @@ Public Class Form1
 
         w = s.ReadToEnd
         Dim srt As New StreamWriter(RecFolder & "\mokuji_.txt", False, enju8)
-        srt.Write(w.ToString)
+        srt.Write(w)
         srt.Close()
         s.Close()
         sr.Close()
@@ -969,8 +969,8 @@ Line2:
                                     Do While System.IO.File.Exists(saveDirectory & html & "(" & ct2 & ")" & "." & ext)
                                         ct2 = ct2 + 1
                                     Loop
-                                    My.Computer.FileSystem.RenameFile(saveDirectory & "temp." & ext, html & "(" & CStr(ct2) & ")" & "." & ext)
-                                    ss3 = Regex.Replace(ss3, img, "../Images/" & html & "(" & CStr(ct2) & ")" & "." & ext)
+                                    My.Computer.FileSystem.RenameFile(saveDirectory & "temp." & ext, html & "(" & ct2 & ")" & "." & ext)
+                                    ss3 = Regex.Replace(ss3, img, "../Images/" & html & "(" & ct2 & ")" & "." & ext)
 
                                 End If
 
@@ -1081,7 +1081,7 @@ Line2:
                     mkji2 = mkji2.Replace("href=""", "")
                     ' An href of "01/05.htm" gives "01-05.htm" padded to 15 characters, the same
                     ' flattened form GetData uses for saved pages.
-                    mkji2 = mkji2.Replace("/", "-").ToString.PadRight(15, " ")
+                    mkji2 = mkji2.Replace("/", "-").PadRight(15, " ")
                     mkji1 = Trim(Regex.Replace(w, "<.+?>", "", RegexOptions.IgnoreCase))
                     ' sk1 is "" until the first section header, so a case listed before it has no
                     ' 4-digit section field and its columns shift left.
@@ -1117,10 +1117,9 @@ Line2:
                     ' MokujiTreeView adds section nodes. The fourth header writes "0003" padded to
                     ' "00030000", which is read as section 3, child 0.
                     sk1 = skcount.ToString.PadLeft(4, "0")
-                    mkji2 = ""
-                    mkji2 = mkji2.Replace("/", "-").ToString.PadRight(15, " ")
+                    mkji2 = Space(15)
 
-                    sb.AppendLine(mkji2 & sk1.ToString.PadRight(8, "0") & mkji1)
+                    sb.AppendLine(mkji2 & sk1.PadRight(8, "0") & mkji1)
 
                     skcount = skcount + 1
                     kcount = 1
@@ -1129,10 +1128,9 @@ Line2:
                     ' Centred paragraphs are also section headers and share the same numbering.
                     mkji1 = Regex.Match(w, "（.+）").ToString
                     sk1 = skcount.ToString.PadLeft(4, "0")
-                    mkji2 = ""
-                    mkji2 = mkji2.Replace("/", "-").ToString.PadRight(15, " ")
+                    mkji2 = Space(15)
 
-                    sb.AppendLine(mkji2 & sk1.ToString.PadRight(8, "0") & mkji1)
+                    sb.AppendLine(mkji2 & sk1.PadRight(8, "0") & mkji1)
 
                     skcount = skcount + 1
                     kcount = 1
@@ -1159,7 +1157,7 @@ Line1:
     ''' <summary>
     ''' Also sets the LMDate field.
     ''' </summary>
-    Private Function LastModify(ByVal address As String)
+    Private Function LastModify(ByVal address As String) As String
 
         WebBrowser2.Navigate(address)
 
