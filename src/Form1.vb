@@ -506,20 +506,16 @@ Public Class Form1
         Dim id As String
         Dim p As Integer
         Dim c As Integer
-        Dim tag As String
         Dim name As String
 
-        Dim LMF As String
-        Dim kugiribasho As String
         Dim nengou As String
         Dim month As String
         Dim day As String
         ' lm must be yyyyMMdd with at least 8 characters. An empty stamp throws here, before the
         ' tree gets its root.
-        LMF = lm
-        month = LMF.Substring(4, 2)
-        day = LMF.Substring(6, 2)
-        nengou = LMF.Substring(0, 4)
+        month = lm.Substring(4, 2)
+        day = lm.Substring(6, 2)
+        nengou = lm.Substring(0, 4)
         ' Era label: 2018 gives 平成30 (2018-2000+12), January to April 2019 give 平成31, May 2019
         ' gives 令和元, and later years give 令和(year-2018), so 2023 is 令和5.
         If Val(nengou) < 2019 Then
@@ -592,14 +588,12 @@ Public Class Form1
     ''' </summary>
     Public Sub GetData(t As Byte)
         System.IO.Directory.CreateDirectory(DataFolderTemp)
-        Dim folder As String
         ' Reads lastModified itself so it also works when called from 強制取得 without Junkai.
         ' Importing the same stamp again reuses and overwrites the same folder.
-        folder = LastModify(SiteAdd)
-        DF = folder
+        DF = LastModify(SiteAdd)
         DataFolderPT = DataFolderP & "\" & TaxName
 
-        RecFolder = DataFolderPT & "\" & folder
+        RecFolder = DataFolderPT & "\" & DF
         System.IO.Directory.CreateDirectory(RecFolder)
         System.IO.Directory.CreateDirectory(RecFolder & "\Images")
         System.IO.Directory.CreateDirectory(RecFolder & "\Styles")
@@ -768,8 +762,7 @@ Line2:
 
             Dim filename As String
             filename = s7.ReadLine()
-            Dim nu As String = filename
-            nu = filename.Replace(RootAdd, "")
+            Dim nu As String = filename.Replace(RootAdd, "")
             nu = Replace(nu, "/", "-")
             Dim id2 As String
             id2 = Regex.Replace(nu, ".htm", "", RegexOptions.IgnoreCase)
@@ -777,7 +770,6 @@ Line2:
             Dim s3 As StreamReader
             s3 = New StreamReader(nu, enju8)
             Dim ss3 As String
-            Dim cc As Integer = 0
 
             Dim tbn As String
 
@@ -798,8 +790,6 @@ Line2:
             Do While s3.EndOfStream = False
 
                 ss3 = s3.ReadLine()
-                Dim ishikirai As String
-                ishikirai = ""
                 If Regex.IsMatch(ss3, "<h1>", RegexOptions.IgnoreCase) Then
                     kaishi = 1
                 End If
@@ -889,13 +879,11 @@ Line2:
                     ' src is pointed at ../Images/, relative to Text.
                     If Regex.IsMatch(ss3, "src=", RegexOptions.IgnoreCase) Then
                         Dim cc2 As Byte
-                        Dim max As Byte
                         Dim ms As MatchCollection
-                        ' cc2 and max are Bytes, so a line with more than 255 src= attributes
+                        ' cc2 is a Byte, so a line with more than 255 src= attributes
                         ' raises OverflowException.
                         cc2 = Regex.Matches(ss3, "src=", RegexOptions.IgnoreCase).Count
                         ms = Regex.Matches(ss3, "src="".+?""", RegexOptions.IgnoreCase)
-                        max = cc2 - 1
 
                         For ct = 0 To ms.Count - 1
 
@@ -906,7 +894,6 @@ Line2:
 
                             Dim html As String
 
-                            Dim file As String
                             Dim ext As String
                             Dim saveDirectory As String = RecFolder & "\Images\"
 
@@ -914,9 +901,8 @@ Line2:
                             ' relative src yields "" and is skipped.
                             html = Regex.Match(ms(ct).ToString, "http.+?""").ToString.Replace("""", "")
                             html = Regex.Replace(html, "http.+/", "")
-                            file = html
 
-                            ext = Regex.Replace(file, "^.+\.", "")
+                            ext = Regex.Replace(html, "^.+\.", "")
 
                             Dim client3 As New WebClient
 
@@ -959,8 +945,6 @@ Line2:
                                 Else
 
                                     Dim ct2 As Byte = 0
-                                    Dim f_name As String
-                                    f_name = System.IO.Path.GetFileNameWithoutExtension(saveDirectory & html)
 
                                     ' Picks the first free suffix. If "fig.gif" exists with a
                                     ' different size and "fig.gif(0).gif" is free, the new file
@@ -987,7 +971,6 @@ Line2:
 
                 End If
 
-                cc = cc + 1
             Loop
 
             s3.Close()
@@ -1458,7 +1441,6 @@ Line1:
 
         Dim doc As mshtml.HTMLDocument
         Dim body As mshtml.HTMLBody
-        Dim txt As String = ""
         Dim ret As Boolean
 
         doc = WebBrowser1.Document.DomDocument
@@ -1554,7 +1536,6 @@ Line1:
 
     Private Sub 書式のコピーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 書式のコピーToolStripMenuItem.Click
 
-        Dim sFullPathkote As String
         Dim sFullPathsaki As String
         Dim sourcestyle As String
         sourcestyle = DataFolderPM & "\" & "stylexml.css"
