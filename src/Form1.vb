@@ -892,30 +892,30 @@ Line2:
                             img = img.Replace("https://http://", "http://")
                             img = img.Replace("https://www.nta.go.jphttp://www.nta.go.jp", "https://www.nta.go.jp")
 
-                            Dim html As String
+                            Dim imgName As String
 
                             Dim ext As String
                             Dim saveDirectory As String = RecFolder & "\Images\"
 
                             ' Takes the file name after the last "/" of an absolute URL. A
                             ' relative src yields "" and is skipped.
-                            html = Regex.Match(ms(ct).ToString, "http.+?""").ToString.Replace("""", "")
-                            html = Regex.Replace(html, "http.+/", "")
+                            imgName = Regex.Match(ms(ct).ToString, "http.+?""").ToString.Replace("""", "")
+                            imgName = Regex.Replace(imgName, "http.+/", "")
 
-                            ext = Regex.Replace(html, "^.+\.", "")
+                            ext = Regex.Replace(imgName, "^.+\.", "")
 
                             Dim client3 As New WebClient
 
-                            If html = "" Then
+                            If imgName = "" Then
                                 Continue For
                             End If
-                            If Not System.IO.File.Exists(saveDirectory & html) Then
+                            If Not System.IO.File.Exists(saveDirectory & imgName) Then
 
 
                                 Try
                                     ' If the download fails, the error is shown and the src is
                                     ' still rewritten to the local path.
-                                    client3.DownloadFile(img, saveDirectory & html)
+                                    client3.DownloadFile(img, saveDirectory & imgName)
                                 Catch ex As Exception
                                     '例外が発生した時の処理
                                     MsgBox(Err.Description)
@@ -923,7 +923,7 @@ Line2:
 
                                 ' img is used as a regex pattern here, so its dots match any
                                 ' character and any other metacharacters in it are interpreted.
-                                ss3 = Regex.Replace(ss3, img, "../Images/" & html)
+                                ss3 = Regex.Replace(ss3, img, "../Images/" & imgName)
 
                             Else
 
@@ -931,7 +931,7 @@ Line2:
                                 ' import. The new image is fetched to temp.<ext> so the two can be
                                 ' compared by size.
                                 client3.DownloadFile(img, saveDirectory & "temp." & ext)
-                                Dim cImg As New System.IO.FileInfo(saveDirectory & html)
+                                Dim cImg As New System.IO.FileInfo(saveDirectory & imgName)
                                 Dim tImg As New System.IO.FileInfo(saveDirectory & "temp." & ext)
 
 
@@ -940,7 +940,7 @@ Line2:
                                 If cImg.Length = tImg.Length Then
 
                                     System.IO.File.Delete(saveDirectory & "temp." & ext)
-                                    ss3 = Regex.Replace(ss3, img, "../Images/" & html)
+                                    ss3 = Regex.Replace(ss3, img, "../Images/" & imgName)
 
                                 Else
 
@@ -950,11 +950,11 @@ Line2:
                                     ' different size and "fig.gif(0).gif" is free, the new file
                                     ' becomes "fig.gif(0).gif". ct2 is a Byte, so a 256th variant
                                     ' would overflow.
-                                    Do While System.IO.File.Exists(saveDirectory & html & "(" & ct2 & ")" & "." & ext)
+                                    Do While System.IO.File.Exists(saveDirectory & imgName & "(" & ct2 & ")" & "." & ext)
                                         ct2 = ct2 + 1
                                     Loop
-                                    My.Computer.FileSystem.RenameFile(saveDirectory & "temp." & ext, html & "(" & ct2 & ")" & "." & ext)
-                                    ss3 = Regex.Replace(ss3, img, "../Images/" & html & "(" & ct2 & ")" & "." & ext)
+                                    My.Computer.FileSystem.RenameFile(saveDirectory & "temp." & ext, imgName & "(" & ct2 & ")" & "." & ext)
+                                    ss3 = Regex.Replace(ss3, img, "../Images/" & imgName & "(" & ct2 & ")" & "." & ext)
 
                                 End If
 
