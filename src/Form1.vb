@@ -1050,7 +1050,6 @@ Line2:
                     ' one full-width space.
                     w = Regex.Replace(w, "&nbsp;&nbsp;", "　", RegexOptions.IgnoreCase)
                     w = Regex.Replace(w, "&nbsp;", " ", RegexOptions.IgnoreCase)
-                    w = Regex.Replace(w, "&nbsp;", " ", RegexOptions.IgnoreCase)
                     w = Regex.Replace(w, "&emsp;", "　", RegexOptions.IgnoreCase)
                     w = Regex.Replace(w, "  ", "　", RegexOptions.IgnoreCase)
                     w = Regex.Replace(w, "<img[^>]+alt=""てん"".+?/>", "填", RegexOptions.IgnoreCase)
