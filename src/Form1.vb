@@ -20,8 +20,8 @@ Public Class Form1
     Public TaxName As String
     Public LMDate As Date
     Public Ver As String
-    Dim enju8 As Encoding = Encoding.GetEncoding("UTF-8")
-    Dim enjpc As Encoding = Encoding.GetEncoding("Shift-JIS")
+    Dim utf8 As Encoding = Encoding.GetEncoding("UTF-8")
+    Dim shiftJis As Encoding = Encoding.GetEncoding("Shift-JIS")
     Dim xsl1 As String
     Dim xsl2 As String
     Dim kw As String
@@ -122,7 +122,7 @@ Public Class Form1
             System.IO.File.CreateText(DataFolderP & "\rireki.txt").Close()
             KRireki = "************更新履歴************"
         Else
-            Dim sr As New System.IO.StreamReader(DataFolderP & "\rireki.txt", enju8)
+            Dim sr As New System.IO.StreamReader(DataFolderP & "\rireki.txt", utf8)
             KRireki = sr.ReadToEnd
             sr.Close()
 
@@ -131,13 +131,13 @@ Public Class Form1
         ' Master files are written only when absent, so edits to them survive restarts. GetData
         ' copies them into each release.
         If System.IO.File.Exists(DataFolderPM & "\kensaku.xsl") = False Then
-            Dim sw As New System.IO.StreamWriter(DataFolderPM & "\kensaku.xsl", False, enju8)
+            Dim sw As New System.IO.StreamWriter(DataFolderPM & "\kensaku.xsl", False, utf8)
             sw.Write(kensaku_xsl)
             sw.Close()
         End If
 
         If System.IO.File.Exists(DataFolderPM & "\stylexml.css") = False Then
-            Dim swc As New System.IO.StreamWriter(DataFolderPM & "\\stylexml.css", False, enju8)
+            Dim swc As New System.IO.StreamWriter(DataFolderPM & "\\stylexml.css", False, utf8)
             swc.Write(stylexml_css)
             swc.Close()
         End If
@@ -451,7 +451,7 @@ Public Class Form1
             ' Koushin is set only when an import happened; both it and NewData are reset after the
             ' history line is written.
             If Koushin = 1 Then
-                Dim ss As New System.IO.StreamWriter(DataFolderP & "\rireki.txt", True, enju8)
+                Dim ss As New System.IO.StreamWriter(DataFolderP & "\rireki.txt", True, utf8)
 
                 Try
 
@@ -501,7 +501,7 @@ Public Class Form1
         Dim w As String
         Dim s As System.IO.StreamReader
         ' The file is opened outside the Try, so a missing file throws to the caller.
-        s = New System.IO.StreamReader(address, enju8)
+        s = New System.IO.StreamReader(address, utf8)
 
         Dim id As String
         Dim p As Integer
@@ -614,11 +614,11 @@ Public Class Form1
         Dim s As StreamReader
         ' Site pages are decoded as Shift-JIS. The copy saved here is UTF-8, which is how it is
         ' reopened below and in mokuji1.
-        s = New StreamReader(sr, enjpc)
+        s = New StreamReader(sr, shiftJis)
         Dim w As String
 
         w = s.ReadToEnd
-        Dim srt As New StreamWriter(RecFolder & "\mokuji_.txt", False, enju8)
+        Dim srt As New StreamWriter(RecFolder & "\mokuji_.txt", False, utf8)
         srt.Write(w)
         srt.Close()
         s.Close()
@@ -631,7 +631,7 @@ Public Class Form1
         ' region, and 2 after "InstanceEndEditable --></div>", after which the remaining lines are
         ' skipped.
         Dim kugiri As Integer = 0
-        ss = New StreamReader(RecFolder & "\mokuji_.txt", enju8)
+        ss = New StreamReader(RecFolder & "\mokuji_.txt", utf8)
 
         Do While ss.EndOfStream = False
 
@@ -679,13 +679,13 @@ Line2:
 
         ss.Close()
 
-        Dim s2 As New StreamWriter(DataFolderTemp & "\list.txt", False, enju8)
+        Dim s2 As New StreamWriter(DataFolderTemp & "\list.txt", False, utf8)
         s2.Write(SB.ToString)
         s2.Close()
 
         mokuji1()
 
-        Dim s4 As New StreamReader(DataFolderTemp & "\list.txt", enju8)
+        Dim s4 As New StreamReader(DataFolderTemp & "\list.txt", utf8)
         ' A download or write error is thrown on to the caller, so nothing is merged and the stamp
         ' is not saved.
         Try
@@ -698,7 +698,7 @@ Line2:
                 sr5 = Client.OpenRead(ss4)
 
                 Dim s5 As StreamReader
-                s5 = New StreamReader(sr5, enjpc)
+                s5 = New StreamReader(sr5, shiftJis)
                 Dim filename As String
                 filename = ss4
                 ' Strips everything up to the category folder and flattens the rest:
@@ -730,7 +730,7 @@ Line2:
 
                 SC.AppendLine(filename)
 
-                Dim ss5 As New StreamWriter(DataFolderTemp & "\" & filename, False, enju8)
+                Dim ss5 As New StreamWriter(DataFolderTemp & "\" & filename, False, utf8)
                 ss5.Write(s5.ReadToEnd)
                 ss5.Close()
                 s5.Close()
@@ -746,11 +746,11 @@ Line2:
         End Try
         ' list2.txt keeps the download order, which is the order in which the cases appear in
         ' qa.html and qa.xml.
-        Dim s6 As New StreamWriter(DataFolderTemp & "\list2.txt", False, enju8)
+        Dim s6 As New StreamWriter(DataFolderTemp & "\list2.txt", False, utf8)
         s6.Write(SC.ToString)
         s6.Close()
 
-        Dim s7 As New StreamReader(DataFolderTemp & "\list2.txt", enju8)
+        Dim s7 As New StreamReader(DataFolderTemp & "\list2.txt", utf8)
         Dim S8 As New StringBuilder
         S8.AppendLine("<!DOCTYPE HTML><html><head><meta http-equiv=""Content-Type"" content=""text/html; charset=utf-8""><title></title><link href=""../Styles/stylexml.css"" rel=""stylesheet"" type=""text/css""></head><body>")
         Dim S9 As New StringBuilder
@@ -768,7 +768,7 @@ Line2:
             id2 = Regex.Replace(nu, ".htm", "", RegexOptions.IgnoreCase)
             nu = DataFolderTemp & "\" & nu
             Dim s3 As StreamReader
-            s3 = New StreamReader(nu, enju8)
+            s3 = New StreamReader(nu, utf8)
             Dim ss3 As String
 
             Dim tbn As String
@@ -980,11 +980,11 @@ Line2:
         s7.Close()
         S8.AppendLine("</body></html>")
         S9.AppendLine("</Honbun></Jou></Joubun>")
-        Dim s10 As New StreamWriter(RecFolder & "\Text\qa.html", False, enju8)
+        Dim s10 As New StreamWriter(RecFolder & "\Text\qa.html", False, utf8)
         ' AppendLine returns the builder, so this writes its full text plus one trailing newline.
         s10.Write(S8.AppendLine)
         s10.Close()
-        Dim s11 As New StreamWriter(RecFolder & "\Text\qa.xml", False, enju8)
+        Dim s11 As New StreamWriter(RecFolder & "\Text\qa.xml", False, utf8)
         s11.Write(S9.AppendLine)
         s11.Close()
 
@@ -1022,7 +1022,7 @@ Line2:
 
         Dim sw As StreamWriter
 
-        s = New StreamReader(RecFolder & "\mokuji_.txt", enju8)
+        s = New StreamReader(RecFolder & "\mokuji_.txt", utf8)
         Do While s.EndOfStream = False
 
             Dim w As String
@@ -1130,7 +1130,7 @@ Line1:
 
         s.Close()
 
-        sw = New StreamWriter(RecFolder & "\mokuji.txt", False, enju8)
+        sw = New StreamWriter(RecFolder & "\mokuji.txt", False, utf8)
         sw.Write(sb.AppendLine)
 
         sw.Close()
@@ -1409,7 +1409,7 @@ Line1:
         "</xsl:stylesheet>"
         ' Overwrites this release's kensaku.xsl. qa.xml refers to it, so opening qa.xml renders
         ' only the matching cases.
-        Dim sw As New System.IO.StreamWriter(DataFolderP & "\" & TaxName & "\" & DF & "\Text\kensaku.xsl", False, enju8)
+        Dim sw As New System.IO.StreamWriter(DataFolderP & "\" & TaxName & "\" & DF & "\Text\kensaku.xsl", False, utf8)
 
 
         sw.Write(xsl1 + kw + xsl2)
@@ -1508,7 +1508,7 @@ Line1:
         MokujiTreeView(RecFolder & "\mokuji.txt", DF, TaxName)
         TreeView1.Nodes(0).Expand()
         getting.fc(1)
-        Dim ss As New System.IO.StreamWriter(DataFolderP & "\rireki.txt", True, enju8)
+        Dim ss As New System.IO.StreamWriter(DataFolderP & "\rireki.txt", True, utf8)
         NewData = TaxName & " の最新データを強制取得で取り込みました。(" & Now.ToString("yyyy年MM月dd日") & ")" & vbCrLf
         ' NewData already ends in vbCrLf, so WriteLine leaves an empty line after it.
         ss.WriteLine(NewData)
@@ -1656,7 +1656,7 @@ Line1:
                 "font-size:small; " & vbCrLf & "font-family:""メイリオ""; " & vbCrLf & "margin-left:1em; " & vbCrLf & "background-color: #FFE; " & vbCrLf & "} " & vbCrLf & "table " & vbCrLf & "{ " & vbCrLf & "margin-top/**/:0em; " & vbCrLf & _
                 "margin-bottom/**/:0em; " & vbCrLf & "text-indent: 2em; " & vbCrLf & "} " & vbCrLf & "li{ " & vbCrLf & "line-height: 1.5em; " & vbCrLf & "} " & vbCrLf & ".red{ " & vbCrLf & "color: #F00; " & vbCrLf & "} " & vbCrLf & ".noListImg{ " & vbCrLf & "list-style-type: none; " & vbCrLf & _
                 "} " & vbCrLf & ".indent2em{ " & vbCrLf & "margin-left: 2em; " & vbCrLf & "text-indent: 1em; } "
-            Dim swc As New System.IO.StreamWriter(DataFolderPM & "\stylexml.css", False, enju8)
+            Dim swc As New System.IO.StreamWriter(DataFolderPM & "\stylexml.css", False, utf8)
             swc.Write(sw)
             swc.Close()
         End If
@@ -1678,7 +1678,7 @@ Line1:
                 "<xsl:attribute name=""alt""><xsl:value-of select=""@alt"" /></xsl:attribute> " & vbCrLf & "</xsl:element> " & vbCrLf & "</span> " & vbCrLf & "</xsl:template> " & vbCrLf & " " & vbCrLf & "</xsl:stylesheet>"
 
 
-            Dim sw2 As New System.IO.StreamWriter(DataFolderPM & "\kensaku.xsl", False, enju8)
+            Dim sw2 As New System.IO.StreamWriter(DataFolderPM & "\kensaku.xsl", False, utf8)
             sw2.Write(sw)
             sw2.Close()
         End If
